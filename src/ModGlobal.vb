@@ -36,7 +36,8 @@ Module ModGlobal
         curpath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase.ToString)
 
         If Not Environment.OSVersion.Platform.ToString = "WinCE" Then
-            curpath = curpath.Substring(6)
+            ' "file:\C:\x" on Windows, "file:/tmp/x" under Mono.
+            curpath = curpath.Substring(If(Path.DirectorySeparatorChar = "/"c, 5, 6))
         End If
         Return CStr(curpath)
     End Function

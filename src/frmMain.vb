@@ -208,7 +208,7 @@ Public Class frmMain
                         myDlg.Dock = DockStyle.Fill
                         myDlg.rtfInfo.SelectionAlignment = HorizontalAlignment.Center
                     Case 1
-                        Dim myList As New BaseList(Me, GetAppPath() & "\data.db3", BaseList.ListMode.db, New String() {"ID", "Title", "Description"})
+                        Dim myList As New BaseList(Me, GetAppPath() & "\data.db3", BaseList.ListMode.Dict, New String() {"ID", "Title", "Description"})
                         myList.Parent = pnlRight
                         myList.Dock = DockStyle.Fill
                 End Select
@@ -243,7 +243,7 @@ Public Class frmMain
             Case 3
                 Select Case thisIcon.Index
                     Case 0
-                        Dim myList As New BaseList(Me, GetAppPath() & "\data.db3", BaseList.ListMode.db, BaseList.NextMode.entry, New String() {"ID", "Title", "Description"})
+                        Dim myList As New BaseList(Me, GetAppPath() & "\data.db3", BaseList.ListMode.Dict, BaseList.NextMode.DictExport, New String() {"ID", "Title", "Description"})
                         myList.Parent = pnlRight
                         myList.Dock = DockStyle.Fill
                 End Select
