@@ -1,0 +1,70 @@
+''' <summary>
+''' Test helper: builds a fresh data.db3 beside the program, and answers the message boxes and
+''' dialogs that a job opens, from a timer on the test's own thread.
+''' </summary>
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+Public Module Ui
+    Public Messages As New List(Of String)
+    Public Answers As New Queue(Of DialogResult)
+    ''' <summary>Handles a modal form that is not a message box.</summary>
+    Public OnDialog As Action(Of Form)
+    Private WithEvents Closer As New Timer With {.Interval = 100}
+
+    Public ReadOnly Property DbFile As String
+        Get
+            Return GetAppPath() & "\data.db3"
+        End Get
+    End Property
+
+    Public Sub FreshData(Optional ByVal extraSql As String = "")
+        SQLiteConnection.ClearAllPools()
+        IO.File.Delete(DbFile)
+        Using conn As New SQLiteConnection("Data Source=" & DbFile)
+            conn.Open()
+            Using cmd = conn.CreateCommand
+                cmd.CommandText = IO.File.ReadAllText(GetAppPath() & "\data.sql") & extraSql
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Messages.Clear()
+        Answers.Clear()
+        OnDialog = Nothing
+        Closer.Start()
+    End Sub
+
+    Public Function Scalar(ByVal sql As String) As Object
+        Using conn As New SQLiteConnection("Data Source=" & DbFile)
+            conn.Open()
+            Using cmd = conn.CreateCommand
+                cmd.CommandText = sql
+                Return cmd.ExecuteScalar
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Raises a control's Click, as a mouse click does.</summary>
+    Public Sub Click(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    Public Function Find(Of T As Control)(ByVal root As Control) As T
+        For Each c As Control In root.Controls
+            If TypeOf c Is T Then Return c
+            Dim found As T = Find(Of T)(c)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If f.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                f.DialogResult = If(Answers.Count > 0, Answers.Dequeue, DialogResult.OK)
+            ElseIf f.Modal AndAlso OnDialog IsNot Nothing Then
+                OnDialog(f)
+            End If
+        Next
+    End Sub
+End Module
