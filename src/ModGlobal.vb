@@ -2,7 +2,9 @@ Imports System.Data.SQLite
 Imports System.IO
 
 Module ModGlobal
+#If WINDOWS Then
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
+#End If
     Private Const EM_LINEFROMCHAR As Integer = &HC9
     Private Const EM_LINEINDEX As Integer = &HBB
     Private Const EM_LINELENGTH As Integer = &HC1
@@ -148,10 +150,11 @@ Module ModGlobal
             length = SendMessage(rtf.Handle, EM_LINELENGTH, index, 0)
             rtf.Select(index + length, 1)
             tx = rtf.SelectedRtf
-            tx = Replace(tx, Chr(13) & Chr(10), "")
+            tx = Replace(tx, Environment.NewLine, "")
             ' The character just past the line's visible text ends its RTF in "par}" only when it
             ' is a paragraph break, so this line ends the previous paragraph and the upward walk
-            ' stops. Stripping CR LF first keeps RTF line wrapping from hiding that suffix.
+            ' stops. Stripping the platform's line breaks first keeps RTF line wrapping from hiding that
+            ' suffix.
             If tx.Substring(tx.Length - 4, 4) = "par}" Then
                 Exit For
             End If
@@ -164,7 +167,7 @@ Module ModGlobal
             length = SendMessage(rtf.Handle, EM_LINELENGTH, index, 0)
             rtf.Select(index + length, 1)
             tx = rtf.SelectedRtf
-            tx = Replace(tx, Chr(13) & Chr(10), "")
+            tx = Replace(tx, Environment.NewLine, "")
             rtf.Select(index, length)
             rtf.SelectionColor = selectcolor
             If tx.Substring(tx.Length - 4, 4) = "par}" Then
@@ -203,7 +206,7 @@ Module ModGlobal
                 length = SendMessage(rtf.Handle, EM_LINELENGTH, index, 0)
                 rtf.Select(index + length, 1)
                 tx = rtf.SelectedRtf
-                tx = Replace(tx, Chr(13) & Chr(10), "")
+                tx = Replace(tx, Environment.NewLine, "")
                 If tx.Substring(tx.Length - 4, 4) = "par}" Then
                     Exit For
                 End If
@@ -223,7 +226,7 @@ Module ModGlobal
                 length = SendMessage(rtf.Handle, EM_LINELENGTH, index, 0)
                 rtf.Select(index + length, 1)
                 tx = rtf.SelectedRtf
-                tx = Replace(tx, Chr(13) & Chr(10), "")
+                tx = Replace(tx, Environment.NewLine, "")
                 rtf.Select(index, length)
                 If rtf.SelectionFont Is Nothing Then
                     rtf.SelectionFont = New Font("Tahoma", size)
@@ -281,7 +284,7 @@ Module ModGlobal
                     End If
                     rtf.Select(index + length, 1)
                     rtfstr = rtf.SelectedRtf
-                    rtfstr = Replace(rtfstr, Chr(13) & Chr(10), "")
+                    rtfstr = Replace(rtfstr, Environment.NewLine, "")
                     rtf.Select(index, length)
                     selTxt += rtf.SelectedText
                     ' The trimmed text of the first paragraph becomes the head line of the output.

@@ -48,6 +48,19 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Starts the main window and opens a page as a click on its icon caption does.</summary>
+    Public Function OpenPage(ByVal main As frmMain, ByVal band As Integer, ByVal icon As Integer) As Control
+        main.Show()
+        main.curoutlookBar.SelectBand(band)
+        Click(CType(main.curoutlookBar.Controls(band).Controls(1), IconPanel).Labels(icon))
+        Return main.pnlRight.Controls(0)
+    End Function
+
+    Public Sub DoubleClick(ByVal c As Control)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
     Public Function Find(Of T As Control)(ByVal root As Control) As T
         For Each c As Control In root.Controls
             If TypeOf c Is T Then Return c
