@@ -405,7 +405,7 @@ Module ModGlobal
         ' point.
         Try
             '以原图格式保存缩略图
-            destImage.Save(destFile, imageFormat)
+            destImage.Save(destFile.Replace("\"c, Path.DirectorySeparatorChar), imageFormat)
             Return True
         Catch ex As Exception
             Return False
