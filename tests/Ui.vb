@@ -53,7 +53,7 @@ Public Module Ui
         main.Show()
         main.curoutlookBar.SelectBand(band)
         Click(CType(main.curoutlookBar.Controls(band).Controls(1), IconPanel).Labels(icon))
-        Return main.pnlRight.Controls(0)
+        Return main.pnlRight.Controls.Cast(Of Control).FirstOrDefault
     End Function
 
     Public Sub DoubleClick(ByVal c As Control)
@@ -61,10 +61,10 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
-    Public Function Find(Of T As Control)(ByVal root As Control) As T
+    Public Function Find(Of T As Control)(ByVal root As Control, Optional ByVal fits As Func(Of T, Boolean) = Nothing) As T
         For Each c As Control In root.Controls
-            If TypeOf c Is T Then Return c
-            Dim found As T = Find(Of T)(c)
+            If TypeOf c Is T AndAlso (fits Is Nothing OrElse fits(c)) Then Return c
+            Dim found As T = Find(c, fits)
             If found IsNot Nothing Then Return found
         Next
         Return Nothing
