@@ -74,14 +74,7 @@ Public Class EntryTests
             Dim page As Entry2 = OpenPage(main, 1, 0)
             Dim editor As CoreEditor = page.Editor
             editor.wbMain.Select(editor.wbMain.TextLength, 0)
-            OnDialog = Sub(f)
-                           OnDialog = Nothing
-                           f.BeginInvoke(Sub()
-                                             ' The file dialog's name box is its one editable combo.
-                                             Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType Is GetType(ComboBox)).Text = source
-                                             Find(Of Button)(f, Function(b) b.Text = "Open").PerformClick()
-                                         End Sub)
-                       End Sub
+            AnswerFileDialog(source)
             editor.tbtbnImage.PerformClick()
             Dim html As String = editor.wbMain.Document.Body.InnerHtml
             Dim saved As String = html.Substring(html.LastIndexOf("<img src=""") + 10).TrimEnd(""""c, ">"c)

@@ -61,6 +61,18 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Answers the next file dialog with a file, as a user typing its name does.</summary>
+    Public Sub AnswerFileDialog(ByVal fileName As String)
+        OnDialog = Sub(f)
+                       OnDialog = Nothing
+                       f.BeginInvoke(Sub()
+                                         ' The file dialog's name box is its one editable combo.
+                                         Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType Is GetType(ComboBox)).Text = fileName
+                                         Find(Of Button)(f, Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                     End Sub)
+                   End Sub
+    End Sub
+
     Public Function Find(Of T As Control)(ByVal root As Control, Optional ByVal fits As Func(Of T, Boolean) = Nothing) As T
         For Each c As Control In root.Controls
             If TypeOf c Is T AndAlso (fits Is Nothing OrElse fits(c)) Then Return c
