@@ -170,7 +170,8 @@ Public Class DictExport
                     End If
                     SQLreader.Close()
                     SQLcommand.Dispose()
-                    txtSummary.Text = txtSummary.Text & vbCrLf & "Mdx source file successfully export !"
+                    ' The summary box belongs to the UI thread, which may be painting it.
+                    Invoke(Sub() txtSummary.Text = txtSummary.Text & vbCrLf & "Mdx source file successfully export !")
 
                 End If
             End With

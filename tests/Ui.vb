@@ -64,11 +64,13 @@ Public Module Ui
     ''' <summary>Answers the next file dialog with a file, as a user typing its name does.</summary>
     Public Sub AnswerFileDialog(ByVal fileName As String)
         OnDialog = Sub(f)
+                       Dim ok As Button = Find(Of Button)(f, Function(b) b.Text = "Open" OrElse b.Text = "Save")
+                       If ok Is Nothing Then Return
                        OnDialog = Nothing
                        f.BeginInvoke(Sub()
                                          ' The file dialog's name box is its one editable combo.
                                          Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType Is GetType(ComboBox)).Text = fileName
-                                         Find(Of Button)(f, Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                         ok.PerformClick()
                                      End Sub)
                    End Sub
     End Sub
