@@ -34,6 +34,9 @@ Public Class Dict
     Public Sub New(ByVal mainFrm As Form, ByVal dbfile As String, ByVal oMode As OperateMode, ByVal dictID As Integer)
         ' Call the InitializeComponent procedure, which initializes the  control.
         InitializeComponent()
+        ' Reading Handle gives rtfInfo its window now: Mono's RichTextBox drops the colours and
+        ' sizes of RTF set before it has one.
+        Dim hInfo As IntPtr = rtfInfo.Handle
         Me.sdbfile = dbfile
         ' This must be assigned before the Select below, because selecting a template reads oMode
         ' in its handler.
@@ -77,6 +80,8 @@ Public Class Dict
                         ' With several rows the last one wins. With none, the box keeps its text.
                         rtfInfo.Rtf = Blob2String(SQLreader("image"))
                     Loop
+                    ' Mono raises no TextChanged when Rtf is set, so the name is taken here too.
+                    rtfInfo_TextChanged(rtfInfo, EventArgs.Empty)
                     SQLreader.Close()
                     SQLcommand.Dispose()
                     rtfInfo.Focus()
@@ -203,6 +208,7 @@ Public Class Dict
         Do While SQLreader.Read()
             rtfInfo.Rtf = Blob2String(SQLreader("template"))
         Loop
+        rtfInfo_TextChanged(rtfInfo, EventArgs.Empty)
         SQLreader.Close()
         SQLcommand.Dispose()
         rtfInfo.Focus()

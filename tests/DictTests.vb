@@ -7,18 +7,17 @@ Public Class DictTests
         FreshData()
         Using main As New frmMain
             Dim page As Dict = OpenPage(main, 0, 0)
-            Assert.Equal("New Dictionary", page.rtfInfo.Lines(0))
-            page.rtfInfo.Rtf = TWO_COLOURS
-            page.rtfInfo.Select(0, 0)
-            page.rtfInfo.SelectedText = "My "
+            Assert.Equal("New Dictionary", page.txtDictName.Text)
+            ' The Font button's colour for the caret's line, then Save without typing.
+            SetFullLineColor(page.rtfInfo, 1, Color.Blue)
             page.tbbtnSave.PerformClick()
             Application.DoEvents()
             Assert.Equal({"Dictionary infomation saved!"}, Messages)
-            Assert.Equal("My Fruit", Scalar("select title from dict"))
+            Assert.Equal("New Dictionary", Scalar("select title from dict"))
             Dim html As String = Blob2String(Scalar("select html from dict"))
             Assert.StartsWith("<p align=center><font size=5 face=", html)
-            Assert.Contains("size=5  color=""ffff0000"">My&nbsp;Fruit</font><br>", html)
-            Assert.Contains("size=3  color=""ff0000ff"">Apples&nbsp;and&nbsp;pears</font><br>", html)
+            Assert.Contains("size=5  color=""ffff0000"">New&nbsp;Dictionary</font><br>", html)
+            Assert.Contains("size=3  color=""Blue"">Description&nbsp;of&nbsp;the&nbsp;dictionary</font><br>", html)
             Assert.Contains("\red0\green0\blue255", Blob2String(Scalar("select image from dict")))
         End Using
     End Sub
@@ -30,8 +29,7 @@ Public Class DictTests
                        OnDialog = Nothing
                        f.BeginInvoke(Sub()
                                          Dim d As Dict = Find(Of Dict)(f)
-                                         d.rtfInfo.Select(0, 0)
-                                         d.rtfInfo.SelectedText = "Red "
+                                         SetFullLineColor(d.rtfInfo, 1, Color.Green)
                                          d.tbbtnSave.PerformClick()
                                          f.Close()
                                      End Sub)
@@ -41,7 +39,10 @@ Public Class DictTests
             list.grdList.Rows(0).Selected = True
             DoubleClick(list.grdList)
             Assert.Equal({"Dictionary infomation Updated!"}, Messages)
-            Assert.Equal("Red Fruit", Scalar("select title from dict"))
+            Assert.Equal("Fruit", Scalar("select title from dict"))
+            Dim html As String = Blob2String(Scalar("select html from dict"))
+            Assert.Contains("size=5  color=""ffff0000"">Fruit</font><br>", html)
+            Assert.Contains("size=3  color=""Green"">Apples&nbsp;and&nbsp;pears</font><br>", html)
         End Using
     End Sub
 
