@@ -74,7 +74,8 @@ Public Class xlsimport
 
         cmbStyle = New System.Windows.Forms.ComboBox
         With cmbStyle
-            .Parent = lvField
+            ' A sibling of the list, since Mono draws a ListView's items above its own children.
+            .Parent = lvField.Parent
             .FlatStyle = FlatStyle.Popup
             .DropDownStyle = ComboBoxStyle.DropDownList
             .DrawMode = DrawMode.OwnerDrawVariable
@@ -365,14 +366,15 @@ Public Class xlsimport
     End Sub
 
     Private Sub lvField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvField.Click
-        ' This places the box over the Style column by offsetting past the width of the Field
-        ' column.
-        cmbStyle.Left = lvField.SelectedItems(0).Position.X + lvField.Columns(0).Width
-        cmbStyle.Top = lvField.SelectedItems(0).Position.Y
+        ' This places the box over the Style column by offsetting past the list's place and the
+        ' width of the Field column.
+        cmbStyle.Left = lvField.Left + lvField.SelectedItems(0).Position.X + lvField.Columns(0).Width
+        cmbStyle.Top = lvField.Top + lvField.SelectedItems(0).Position.Y
         ' Setting SelectedIndex can raise StyleSelectedIndexChanged, which hides the box. That is
         ' why Visible is set only after this line. A style text not in the list gives index -1.
         cmbStyle.SelectedIndex = cmbStyle.Items.IndexOf(lvField.SelectedItems(0).SubItems(1).Text)
         cmbStyle.Visible = True
+        cmbStyle.BringToFront()
     End Sub
 
     Private Sub lvField_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvField.MouseMove

@@ -17,12 +17,6 @@ Public Class ImportTests
                          page.lvField.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text))
             Assert.Equal("<font face=微软雅黑 size=5 color=#FF0000>apple</font><br/><font face=Tahoma size=3 color=#000000>ˈæpl</font><br/>" &
                          "<font face=Tahoma size=3 color=#000000>a&nbsp;red&nbsp;fruit</font><br/>", page.wbPreview.Document.Body.InnerHtml)
-            ' A click on a field opens its style list, and picking a style restyles the preview.
-            page.lvField.Items(1).Selected = True
-            Click(page.lvField)
-            Find(Of ComboBox)(page.lvField).SelectedIndex = 2
-            Assert.Equal("3-音标", page.lvField.Items(1).SubItems(1).Text)
-            Assert.Contains("<font face=Lucida Sans Unicode size=2 color=#0000FF>ˈæpl</font>", page.wbPreview.Document.Body.InnerHtml)
             page.cmbSheet.SelectedIndex = 1
             page.btnPreview.PerformClick()
             Assert.Contains("Empty Sheet!", page.wbPreview.Document.Body.InnerHtml)
@@ -35,10 +29,20 @@ Public Class ImportTests
         Using main As New frmMain
             Dim page As xlsimport = OpenWorkbook(main)
             page.btnPreview.PerformClick()
+            ' A click on a field shows its style list in front, over the field's Style cell, and
+            ' picking a style restyles the preview.
+            page.lvField.Items(1).Selected = True
+            Click(page.lvField)
+            Dim styles As ComboBox = page.Controls(0)
+            Assert.True(styles.Visible)
+            Assert.Equal(page.lvField.Top + page.lvField.Items(1).Position.Y, styles.Top)
+            styles.SelectedIndex = 1
+            Assert.Equal("2-词条", page.lvField.Items(1).SubItems(1).Text)
+            Assert.Contains("<font face=微软雅黑 size=5 color=#FF0000>ˈæpl</font>", page.wbPreview.Document.Body.InnerHtml)
             page.btnStart.PerformClick()
             Assert.Equal({"Import completed!"}, Messages)
             Assert.Equal("apple,pear,plum", Scalar("select group_concat(entry) from (select entry from entry where dictid = 1 order by id)"))
-            Assert.Equal("<font face=微软雅黑 size=5 color=#FF0000>pear</font><br/><font face=Tahoma size=3 color=#000000>&nbsp;</font><br/>" &
+            Assert.Equal("<font face=微软雅黑 size=5 color=#FF0000>pear</font><br/><font face=微软雅黑 size=5 color=#FF0000>&nbsp;</font><br/>" &
                          "<font face=Tahoma size=3 color=#000000>a&nbsp;green&nbsp;fruit</font><br/>", Blob2String(Scalar("select html from entry where entry = 'pear'")))
         End Using
     End Sub
