@@ -126,17 +126,16 @@ Namespace Global.System.Windows.Forms
             Me.box = box
         End Sub
 
-        ''' <summary>The document without its style blocks, which a browser keeps in the head.</summary>
+        ''' <summary>
+        ''' The document without its style blocks, which a browser keeps in the head. Setting it
+        ''' replaces the whole text, as clearing a browser's body does before a page writes anew.
+        ''' </summary>
         Public Property InnerHtml As String
             Get
                 Return StyleBlock.Replace(box.Text, "").Trim
             End Get
             Set(ByVal value As String)
-                Dim styles As String = ""
-                For Each m As Match In StyleBlock.Matches(box.Text)
-                    styles &= m.Value
-                Next
-                box.Text = styles & value
+                box.Text = value
             End Set
         End Property
 

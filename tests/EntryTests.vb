@@ -94,7 +94,8 @@ Public Class EntryTests
             list.txtEntry.Text = "an"
             list.btnFilter.PerformClick()
             Assert.Equal({"banana"}, list.lstEntry.Items.Cast(Of DataRowView).Select(Function(r) r("value")))
-            Assert.Equal("<p>banana</p>", list.wbPreview.Document.Body.InnerHtml)
+            ' One style block, then the entry.
+            Assert.Equal("<style><!-- p {margin:3pt 0 0 0; line-height:110%} --></style><p>banana</p>", list.wbPreview.Text)
             OnDialog = Sub(f)
                            OnDialog = Nothing
                            f.BeginInvoke(Sub()
