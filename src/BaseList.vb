@@ -50,6 +50,7 @@ Public Class BaseList
         Me.MainForm = mainFrm
         Me.lMode = lMode
         Me.nMode = nMode
+        Me.dbfile = dbfile
 
         'DB
         SQLConnect = New SQLiteConnection
@@ -141,7 +142,7 @@ Public Class BaseList
                     cmbField.Items.Add(SQLreader.GetName(i).ToUpper)
                 Next
 
-                Dim iRead As Object() = New Object(1) {}
+                Dim iRead As Object() = New Object(SQLreader.FieldCount - 1) {}
                 While SQLreader.Read
                     SQLreader.GetValues(iRead)
                     grdList.Rows.Add(iRead)
@@ -151,7 +152,8 @@ Public Class BaseList
         Catch ex As Exception
             MsgBox("Filter string is error!", MsgBoxStyle.Exclamation, "Mdx Source File Maker")
         Finally
-            SQLreader.Close()
+            ' A first query that fails leaves no reader to close.
+            If SQLreader IsNot Nothing Then SQLreader.Close()
             SQLcommand.Dispose()
         End Try
     End Sub
@@ -169,13 +171,14 @@ Public Class BaseList
             .MaximizeBox = False
         End With
 
-        Dim pnlConfig As Dict = New Dict(MainForm, GetAppPath() & "\data.db3", Dict.OperateMode.Edit, iCurId)
+        Dim pnlConfig As Dict = New Dict(MainForm, dbfile, Dict.OperateMode.Edit, iCurId)
         pnlConfig.Parent = configFrm
         configFrm.Width = pnlConfig.Width + 5
         configFrm.Height = pnlConfig.Height + 30
         pnlConfig.Dock = DockStyle.Fill
 
         configFrm.ShowDialog()
+        configFrm.Dispose()
     End Sub
 
     Private Sub ExportDict()
@@ -191,7 +194,7 @@ Public Class BaseList
             .MaximizeBox = False
         End With
 
-        Dim pnlConfig As DictExport = New DictExport(MainForm, GetAppPath() & "\data.db3", iCurId)
+        Dim pnlConfig As DictExport = New DictExport(MainForm, dbfile, iCurId)
         pnlConfig.Parent = configFrm
         configFrm.Width = pnlConfig.Width + 5
         configFrm.Height = pnlConfig.Height + 30

@@ -55,8 +55,10 @@ Public Class CoreEditor
         Try
             ' The mirrored text is the element's text up to the first line break. For example,
             ' "apple" & vbCrLf & "fruit" gives "apple". With no break, or a break at position 0,
-            ' the whole text is trimmed and used.
-            If element.InnerText.IndexOf(vbCrLf) > 0 Then
+            ' the whole text is trimmed and used. An element with no text clears the box.
+            If element.InnerText Is Nothing Then
+                txtBox.Text = ""
+            ElseIf element.InnerText.IndexOf(vbCrLf) > 0 Then
                 txtBox.Text = element.InnerText.Substring(0, element.InnerText.IndexOf(vbCrLf))
             Else
                 txtBox.Text = element.InnerText.Trim
@@ -89,7 +91,8 @@ Public Class CoreEditor
 
 #Region "Control Event"
     Private Sub doc_clicked(sender As Object, e As HtmlElementEventArgs)
-        ' The clicked element becomes the source for the text box mirror.
+        ' The clicked element becomes the source for the text box mirror, in place of the last one.
+        If element IsNot Nothing Then RemoveHandler element.KeyUp, AddressOf element_keyUp
         element = wbMain.Document.ActiveElement
         AddHandler element.KeyUp, AddressOf element_keyUp
     End Sub

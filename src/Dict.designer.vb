@@ -8,6 +8,8 @@ Partial Class Dict
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        ' The control's own database connection is closed with it.
+        If disposing AndAlso SQLConnect IsNot Nothing Then SQLConnect.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 

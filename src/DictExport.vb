@@ -70,6 +70,7 @@ Public Class DictExport
             .ScrollBars = ScrollBars.Vertical
             .ReadOnly = True
         End With
+        AddHandler txtDictInfo.Enter, AddressOf txtDictInfo_Enter
     End Sub
     '**********************************************************************************************
     Private Sub SetBackImage()
@@ -143,14 +144,19 @@ Public Class DictExport
                     Dim MafSW As System.IO.StreamWriter
 
                     If SQLreader.HasRows Then
-                        With Me.pbExportDict
-                            .Minimum = 0
-                            ' Maximum is the count read at construction and each row adds 1, so
-                            ' the rows read here must not outnumber it, or setting Value past
-                            ' Maximum throws.
-                            .Maximum = iEntryCount
-                            .Step = 1
-                        End With
+                        ' The progress bar belongs to the UI thread, like the summary box below.
+                        Invoke(Sub()
+                                   With Me.pbExportDict
+                                       .Minimum = 0
+                                       ' Each export starts again from 0.
+                                       .Value = 0
+                                       ' Maximum is the count read at construction and each row
+                                       ' adds 1, so the rows read here must not outnumber it, or
+                                       ' setting Value past Maximum throws.
+                                       .Maximum = iEntryCount
+                                       .Step = 1
+                                   End With
+                               End Sub)
                         ' False overwrites an existing file; Encoding.Default writes in the system
                         ' ANSI code page.
                         MafSW = New System.IO.StreamWriter(OutFrm.FileName, False, System.Text.Encoding.Default)
@@ -158,7 +164,7 @@ Public Class DictExport
                         ' entries written so far.
                         MafSW.AutoFlush = True
                         While SQLreader.Read()
-                            pbExportDict.Value += 1
+                            Invoke(Sub() pbExportDict.Value += 1)
                             ' Each record is the headword on one line, a shared style line, the
                             ' HTML body, then a "</>" line that closes the entry.
                             MafSW.Write(SQLreader.GetString(0) & vbCrLf & "<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style>" & vbCrLf)
@@ -188,6 +194,9 @@ Public Class DictExport
     Private Sub tbbtnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbbtnExport.Click
         ''''''''''thread version'''''''''
 
+        ' One export at a time: the thread shares this control's command, reader and connection.
+        If tExportDict IsNot Nothing AndAlso tExportDict.IsAlive Then Exit Sub
+
         tExportDict = New Thread(AddressOf Me.ExportDict)
 
         tExportDict.Name = CStr("ExportDict")
@@ -201,7 +210,8 @@ Public Class DictExport
     End Sub
     '******************************************************************************
     Private Sub tbbtnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbbtnCopy.Click
-        Clipboard.SetText(txtDictInfo.Text)
+        ' The clipboard takes no empty text.
+        If txtDictInfo.Text <> "" Then Clipboard.SetText(txtDictInfo.Text)
     End Sub
     Private Sub DictExport_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 

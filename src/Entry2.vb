@@ -211,9 +211,11 @@ Public Class Entry2
             G = Short.Parse(fontColor.Substring(3, 2), System.Globalization.NumberStyles.AllowHexSpecifier)
             B = Short.Parse(fontColor.Substring(5, 2), System.Globalization.NumberStyles.AllowHexSpecifier)
             bush = New SolidBrush(Color.FromArgb(CInt(R), CInt(G), CInt(B)))
+            bush.Dispose()
             bush = New SolidBrush(ConvertToColor(fontColor))
-            e.Graphics.DrawString(cmb.Items(e.Index).ToString, _
-                New System.Drawing.Font(fontname, CSng(fontSize)), bush, e.Bounds)
+            Using font As New System.Drawing.Font(fontname, CSng(fontSize))
+                e.Graphics.DrawString(cmb.Items(e.Index).ToString, font, bush, e.Bounds)
+            End Using
         Finally
             If bush IsNot Nothing Then
                 bush.Dispose()
@@ -252,6 +254,7 @@ Public Class Entry2
             Dim font As New System.Drawing.Font(fontname, CSng(fontSize))
             Dim ev As SizeF = e.Graphics.MeasureString(cmb.Items(e.Index).ToString, _
                 font)
+            font.Dispose()
             ' The row is sized to the item text measured in the style's font, using the same size
             ' mapping as StyleItemDraw.
             e.ItemHeight = CInt(ev.Height)
@@ -321,8 +324,8 @@ Public Class Entry2
             .MaximizeBox = False
         End With
 
-        ' The list opens data.db3 in the application folder, not the dbfile given to this control.
-        elst = New EntryList(frm, GetAppPath() & "\data.db3", iCurDictId)
+        ' The list opens the same database as this control.
+        elst = New EntryList(frm, sdbfile, iCurDictId)
         ' The dictionary list is disabled, so the user cannot leave the dictionary chosen above.
         elst.lstDict.Enabled = False
         elst.Parent = frm
@@ -331,6 +334,7 @@ Public Class Entry2
         elst.Dock = DockStyle.Fill
         AddHandler frm.FormClosing, AddressOf frmEdit_FormClosing
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub frmEdit_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)

@@ -83,16 +83,16 @@ Public Class EntryList
             SQLreader.GetValues(obj)
             ds.Rows.Add(obj)
         End While
+        ' Closed before the list is bound, because selecting a row runs loadEntry, which
+        ' reassigns the shared SQLcommand and SQLreader fields.
+        SQLreader.Close()
+        SQLcommand.Dispose()
         lstDict.DataSource = ds
         lstDict.DisplayMember = "value"
         lstDict.ValueMember = "key"
         ' Selecting the first row raises lstDict_SelectedIndexChanged, which sets iCurDictId and
-        ' runs loadEntry; that reassigns the shared SQLcommand and SQLreader fields before the
-        ' next two lines run.
+        ' runs loadEntry.
         If lstDict.Items.Count > 0 Then lstDict.SelectedIndex = 0
-
-        SQLreader.Close()
-        SQLcommand.Dispose()
     End Sub
 
     Private Sub loadEntry()
@@ -110,13 +110,14 @@ Public Class EntryList
             SQLreader.GetValues(obj)
             dsentry.Rows.Add(obj)
         End While
+        ' Closed before the list is bound, because selecting an entry runs PreviewEntry.
+        SQLreader.Close()
+        SQLcommand.Dispose()
         lstEntry.DataSource = dsentry
         lstEntry.DisplayMember = "value"
         lstEntry.ValueMember = "key"
 
         If lstEntry.Items.Count > 0 Then lstEntry.SelectedIndex = 0
-        SQLreader.Close()
-        SQLcommand.Dispose()
     End Sub
 
 
@@ -151,8 +152,8 @@ Public Class EntryList
             .MaximizeBox = False
         End With
 
-        ' The editor is given data.db3 in the application folder, not sdbfile.
-        create = New Entry2(myform, GetAppPath() & "\data.db3", Entry2.OperateMode.Edit, iCurDictId, iCurEntryId)
+        ' The editor opens the same database as this list.
+        create = New Entry2(myform, sdbfile, Entry2.OperateMode.Edit, iCurDictId, iCurEntryId)
         create.Parent = myform
         myform.Width = create.Editor.Width + 5
         myform.Height = create.Height + 30
@@ -161,6 +162,7 @@ Public Class EntryList
 
         ' This blocks until the dialog closes; the entry list is not reloaded afterwards.
         myform.ShowDialog()
+        myform.Dispose()
     End Sub
 
     Private Sub lstDict_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstDict.SelectedIndexChanged
@@ -200,6 +202,8 @@ Public Class EntryList
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim sSql As String = ""
 
+        ' With no dictionary there is nothing to filter.
+        If lstDict.SelectedItem Is Nothing Then Exit Sub
         iCurDictId = lstDict.SelectedItem.item("key")
         sSql = String.Format("select id,entry from entry where dictid = {0} and entry like @filter order by entry asc", _
                              iCurDictId)
@@ -222,13 +226,14 @@ Public Class EntryList
             SQLreader.GetValues(obj)
             dsentry.Rows.Add(obj)
         End While
+        ' Closed before the list is bound, because selecting an entry runs PreviewEntry.
+        SQLreader.Close()
+        SQLcommand.Dispose()
         lstEntry.DataSource = dsentry
         lstEntry.DisplayMember = "value"
         lstEntry.ValueMember = "key"
 
         If lstEntry.Items.Count > 0 Then lstEntry.SelectedIndex = 0
-        SQLreader.Close()
-        SQLcommand.Dispose()
     End Sub
 
 #End Region

@@ -112,7 +112,7 @@ Module ModGlobal
         ' Ampersands go first so the entities added below are not escaped again.
         html = Replace(s, "&", "&amp;")
         html = Replace(html, Chr(34), "&quot;")
-        html = Replace(html, "'", "&quot;")
+        html = Replace(html, "'", "&#39;")
         html = Replace(html, "<", "&lt;")
         html = Replace(html, ">", "&gt;")
         html = Replace(html, " ", "&nbsp;")
@@ -288,7 +288,7 @@ Module ModGlobal
                     rtf.Select(index, length)
                     selTxt += rtf.SelectedText
                     ' The trimmed text of the first paragraph becomes the head line of the output.
-                    If (line = 0) Then r = Trim(selTxt)
+                    If (jLine = 0) Then r = Trim(selTxt)
                     If rtfstr.Substring(rtfstr.Length - 4, 4) = "par}" Then
                         line = line + 1
                         brushOn = False

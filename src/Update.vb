@@ -54,8 +54,9 @@ Public Class Update
         SQLcommand.Dispose()
 
         pbUpdate.Minimum = 0
-        ' Progress values are the zero-based row offsets, so the maximum is the count minus one.
-        pbUpdate.Maximum = iTotalEntry - 1
+        ' Progress values are the zero-based row offsets, so the maximum is the count minus one,
+        ' and 0 when there are no entries.
+        pbUpdate.Maximum = Math.Max(iTotalEntry - 1, 0)
 
         btnOk.Enabled = True
 
@@ -72,41 +73,52 @@ Public Class Update
         SQLcommand = SQLConnect.CreateCommand
         Dim mytran As SQLiteTransaction
         ' Nothing is stored unless every entry succeeds, because Commit is reached only after the
-        ' loop.
+        ' loop; a failure rolls the version row and every entry back.
         mytran = SQLConnect.BeginTransaction
-
-        '1.update version
-        SQLcommand.CommandText = "insert into system (id,name,data) values (2,'version',@str)"
-        SQLcommand.Parameters.Add(String2Blob("2.0uncompress"))
-        out = SQLcommand.ExecuteNonQuery()
-
-        '2.update all entries
-        For i = 0 To iTotalEntry - 1 Step 1
-            ' Rows are read one at a time by offset, so the loop relies on the row count and scan
-            ' order staying the same while it runs.
-            SQLcommand.CommandText = System.String.Format("select id,entry,html from entry Limit {0},1 ", i)
-            SQLreader = SQLcommand.ExecuteReader
-            While SQLreader.Read()
-                iCurEntryId = SQLreader.GetInt32(0)
-                sDesc = SQLreader.GetString(1)
-                sHtml = Blob2String(CType(SQLreader("html"), Byte()))
-            End While
-            SQLreader.Close()
-
-            ' The stored html begins with the headword, which is cut off. For entry "cat",
-            ' "cat<p>pet</p></>" becomes "<p>pet</p>". Html shorter than the headword makes
-            ' Substring throw.
-            sHtml = sHtml.Substring(sDesc.Length)
-            ' Every "</>" is removed, not only one at the end.
-            sHtml = sHtml.Replace("</>", "")
-
-            pbUpdate.Value = i
-            SQLcommand.CommandText = String.Format("update entry set detail='2.0uncompress', html=@html where id = {0};", iCurEntryId)
-            SQLcommand.Parameters.Add(Html2Blob(sHtml))
+        Try
+            '1.update version
+            SQLcommand.CommandText = "insert into system (id,name,data) values (2,'version',@str)"
+            SQLcommand.Parameters.Add(String2Blob("2.0uncompress"))
             out = SQLcommand.ExecuteNonQuery()
-        Next
-        mytran.Commit()
-        SQLcommand.Dispose()
+
+            '2.update all entries
+            For i = 0 To iTotalEntry - 1 Step 1
+                ' Rows are read one at a time by offset, so the loop relies on the row count and scan
+                ' order staying the same while it runs.
+                SQLcommand.CommandText = System.String.Format("select id,entry,html from entry Limit {0},1 ", i)
+                SQLreader = SQLcommand.ExecuteReader
+                While SQLreader.Read()
+                    iCurEntryId = SQLreader.GetInt32(0)
+                    sDesc = SQLreader.GetString(1)
+                    sHtml = Blob2String(CType(SQLreader("html"), Byte()))
+                End While
+                SQLreader.Close()
+
+                ' The stored html begins with the headword, which is cut off. For entry "cat",
+                ' "cat<p>pet</p></>" becomes "<p>pet</p>". Html shorter than the headword makes
+                ' Substring throw.
+                sHtml = sHtml.Substring(sDesc.Length)
+                ' Every "</>" is removed, not only one at the end.
+                sHtml = sHtml.Replace("</>", "")
+
+                pbUpdate.Value = i
+                SQLcommand.CommandText = String.Format("update entry set detail='2.0uncompress', html=@html where id = {0};", iCurEntryId)
+                ' Each row binds its own html, not an earlier row's.
+                SQLcommand.Parameters.Clear()
+                SQLcommand.Parameters.Add(Html2Blob(sHtml))
+                out = SQLcommand.ExecuteNonQuery()
+            Next
+            mytran.Commit()
+        Catch ex As Exception
+            ' Nothing of this run is kept; the dialog stays open, and Exit ends the program.
+            mytran.Rollback()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+            Exit Sub
+        Finally
+            If SQLreader IsNot Nothing Then SQLreader.Close()
+            mytran.Dispose()
+            SQLcommand.Dispose()
+        End Try
 
         Me.ParentForm.Close()
 

@@ -95,6 +95,7 @@ Public Class frmMain
             myUpdate.Dock = DockStyle.Fill
             ' This is modal, so InitApp waits until the update form closes.
             myUpdateForm.ShowDialog()
+            myUpdateForm.Dispose()
         End If
         rdr.Close()
         cmd.Dispose()
@@ -222,6 +223,7 @@ Public Class frmMain
                             myDlg.Parent = pnlRight
                             myDlg.Dock = DockStyle.Fill
                         Else
+                            myDlg.Dispose()
                             Exit Select
                         End If
                     Case 1

@@ -160,8 +160,11 @@ Public Class xlsimport
             b = Int16.Parse(FontColor.Substring(5, 2), System.Globalization.NumberStyles.AllowHexSpecifier)
 
             myBrush = New SolidBrush(Color.FromArgb(r, g, b))
+            myBrush.Dispose()
             myBrush = New SolidBrush(ModGlobal.ConvertToColor(FontColor))
-            e.Graphics.DrawString(cmbStyle.Items(e.Index).ToString(), New Font(FontName, FontSize), myBrush, e.Bounds)
+            Using f As New Font(FontName, FontSize)
+                e.Graphics.DrawString(cmbStyle.Items(e.Index).ToString(), f, myBrush, e.Bounds)
+            End Using
         Finally
             If Not myBrush Is Nothing Then
                 myBrush.Dispose()
@@ -206,6 +209,7 @@ Public Class xlsimport
 
             Dim f As Font = New Font(FontName, FontSize)
             Dim size As SizeF = e.Graphics.MeasureString(cmbStyle.Items(e.Index).ToString(), f)
+            f.Dispose()
             ' ItemHeight is an Integer, so the measured height is rounded. For example, 14.6
             ' becomes 15.
             e.ItemHeight = size.Height
@@ -238,7 +242,8 @@ Public Class xlsimport
             For i = 0 To lvField.Items.Count - 1
                 ' The grid indexer is (column, row). Every list item matches one grid column,
                 ' because both come from the same column set.
-                h = DataGridView1(i, 0).Value
+                ' An empty cell becomes a single space, as on import.
+                h = If(TypeOf DataGridView1(i, 0).Value Is DBNull, " ", DataGridView1(i, 0).Value)
                 h = HtmlEncode(h)
                 styleId = lvField.Items(i).SubItems.Item(1).Text.Substring(0, lvField.Items(i).SubItems.Item(1).Text.IndexOf("-"))
                 SQLcommand.CommandText = String.Format("select fontname,fontsize,color from style where id = {0}", styleId)
@@ -253,7 +258,7 @@ Public Class xlsimport
                 SQLreader.Close()
                 ' Each field becomes one font-tagged line, with face, size and color taken
                 ' straight from the style row.
-                sContent = String.Format("<font face={0} size={1} color={2}>{3}</font><br/>", FontName, FontSize, FontColor, h)
+                sContent = String.Format("<font face=""{0}"" size={1} color={2}>{3}</font><br/>", FontName, FontSize, FontColor, h)
                 content += sContent
             Next
             wbPreview.Document.Body.InnerHtml = String.Empty
@@ -319,8 +324,9 @@ Public Class xlsimport
             For Each drRow In dtSheet.Rows
                 sTableName = drRow.Item("TABLE_NAME").ToString()
                 ' Jet reports an Excel sheet as its name plus a trailing "$", for example
-                ' "Sheet1$". The last character is dropped here, and btnPreview adds the "$" back
-                ' when it builds the query.
+                ' "Sheet1$", in quotes where the name holds a space: "'My Words$'". The quotes and
+                ' the "$" are dropped here, and btnPreview adds the "$" back when it builds the query.
+                sTableName = sTableName.Trim("'"c)
                 cmbSheet.Items.Add(sTableName.Substring(0, sTableName.Length - 1))
                 i += 1
             Next
@@ -430,7 +436,8 @@ Public Class xlsimport
 
                 btnStart.Enabled = True
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
         End Try
 
@@ -456,59 +463,69 @@ Public Class xlsimport
         iCurDictId = cmbDictList.Text.Substring(0, cmbDictList.Text.IndexOf("-"))
         SQLcommand = SQLConnect.CreateCommand
         ' All inserts share one transaction that is committed only after the last row. An
-        ' exception before that leaves every row of this run uncommitted.
+        ' exception before that rolls back every row of this run.
         trans = SQLConnect.BeginTransaction
-        ' The grid's last row is the blank new-row placeholder (AllowUserToAddRows keeps its
-        ' default), so it stops at RowCount - 2. With 10 data rows, RowCount is 11 and rows 0 to 9
-        ' are imported.
-        For i = 0 To DataGridView1.RowCount - 2
-            content = ""
-            For k = 0 To lvField.Items.Count - 1
-                ' An empty cell becomes a single space, so both the word and the html still get a
-                ' string.
-                If TypeOf (DataGridView1(k, i).Value) Is DBNull Then
-                    h = " "
-                Else
-                    h = DataGridView1(k, i).Value
-                End If
+        Try
+            ' The grid's last row is the blank new-row placeholder (AllowUserToAddRows keeps its
+            ' default), so it stops at RowCount - 2. With 10 data rows, RowCount is 11 and rows 0 to 9
+            ' are imported.
+            For i = 0 To DataGridView1.RowCount - 2
+                content = ""
+                For k = 0 To lvField.Items.Count - 1
+                    ' An empty cell becomes a single space, so both the word and the html still get a
+                    ' string.
+                    If TypeOf (DataGridView1(k, i).Value) Is DBNull Then
+                        h = " "
+                    Else
+                        h = DataGridView1(k, i).Value
+                    End If
 
-                ' The entry word is the first column's raw text, taken before HtmlEncode. The
-                ' stored html holds the encoded text.
-                If k = 0 Then
-                    sWord = h
-                End If
+                    ' The entry word is the first column's raw text, taken before HtmlEncode. The
+                    ' stored html holds the encoded text.
+                    If k = 0 Then
+                        sWord = h
+                    End If
 
-                h = HtmlEncode(h)
-                styleId = lvField.Items(k).SubItems.Item(1).Text.Substring(0, lvField.Items(k).SubItems.Item(1).Text.IndexOf("-"))
-                SQLcommand.CommandText = String.Format("select fontname,fontsize,color from style where id = {0}", styleId)
-                SQLreader = SQLcommand.ExecuteReader()
-                If SQLreader.HasRows Then
-                    While SQLreader.Read
-                        FontName = SQLreader.GetString(0)
-                        FontSize = SQLreader.GetInt32(1)
-                        FontColor = SQLreader.GetString(2)
-                    End While
-                End If
-                SQLreader.Close()
-                sContent = String.Format("<font face={0} size={1} color={2}>{3}</font><br/>", FontName, FontSize, FontColor, h)
-                content += sContent
+                    h = HtmlEncode(h)
+                    styleId = lvField.Items(k).SubItems.Item(1).Text.Substring(0, lvField.Items(k).SubItems.Item(1).Text.IndexOf("-"))
+                    SQLcommand.CommandText = String.Format("select fontname,fontsize,color from style where id = {0}", styleId)
+                    SQLreader = SQLcommand.ExecuteReader()
+                    If SQLreader.HasRows Then
+                        While SQLreader.Read
+                            FontName = SQLreader.GetString(0)
+                            FontSize = SQLreader.GetInt32(1)
+                            FontColor = SQLreader.GetString(2)
+                        End While
+                    End If
+                    SQLreader.Close()
+                    sContent = String.Format("<font face=""{0}"" size={1} color={2}>{3}</font><br/>", FontName, FontSize, FontColor, h)
+                    content += sContent
+                Next
+
+                ' insert
+
+                SQLcommand.CommandText = String.Format("insert into entry (dictid,entry, detail,html, createdate) values ({0},@entry,'2.0uncompress', @html, '{1}');", iCurDictId, sDate)
+                ' The same command object is reused for every row, so the previous row's parameters
+                ' are cleared before new ones are bound.
+                SQLcommand.Parameters.Clear()
+                SQLcommand.Parameters.AddWithValue("@entry", sWord)
+                ' Only @entry is added by name here, so the parameter returned by Html2Blob is what
+                ' supplies @html in the insert.
+                SQLcommand.Parameters.Add(Html2Blob(content))
+                SQLcommand.ExecuteNonQuery()
+
             Next
-
-            ' insert
-
-            SQLcommand.CommandText = String.Format("insert into entry (dictid,entry, detail,html, createdate) values ({0},@entry,'2.0uncompress', @html, '{1}');", iCurDictId, sDate)
-            ' The same command object is reused for every row, so the previous row's parameters
-            ' are cleared before new ones are bound.
-            SQLcommand.Parameters.Clear()
-            SQLcommand.Parameters.AddWithValue("@entry", sWord)
-            ' Only @entry is added by name here, so the parameter returned by Html2Blob is what
-            ' supplies @html in the insert.
-            SQLcommand.Parameters.Add(Html2Blob(content))
-            SQLcommand.ExecuteNonQuery()
-
-        Next
-        trans.Commit()
-        SQLcommand.Dispose()
+            trans.Commit()
+        Catch ex As Exception
+            ' No row of this run is kept, and the connection is free for the next import.
+            trans.Rollback()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+            Exit Sub
+        Finally
+            If SQLreader IsNot Nothing Then SQLreader.Close()
+            trans.Dispose()
+            SQLcommand.Dispose()
+        End Try
 
         MsgBox("Import completed!", MsgBoxStyle.Information, "Mdx Source File Maker")
 

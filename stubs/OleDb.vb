@@ -41,12 +41,12 @@ Namespace Global.System.Data.OleDb
             connState = ConnectionState.Open
         End Sub
 
-        ''' <summary>Jet names each sheet as a table: its name and a "$".</summary>
+        ''' <summary>Jet names each sheet as a table: its name and a "$", in quotes where the name holds a space.</summary>
         Public Function GetOleDbSchemaTable(ByVal schema As Guid, ByVal restrictions As Object()) As DataTable
             Dim table As New DataTable
             table.Columns.Add("TABLE_NAME")
             For Each name As String In Sheets.Keys
-                table.Rows.Add(name & "$")
+                table.Rows.Add(If(name.Contains(" "), "'" & name & "$'", name & "$"))
             Next
             Return table
         End Function

@@ -11,15 +11,21 @@ Public Class ImportTests
         FreshData("INSERT INTO dict (title) VALUES ('Fruit');")
         Using main As New frmMain
             Dim page As xlsimport = OpenWorkbook(main)
-            Assert.Equal({"Sheet1", "Sheet2"}, page.cmbSheet.Items.Cast(Of String))
+            Assert.Equal({"Sheet1", "Sheet2", "My Words"}, page.cmbSheet.Items.Cast(Of String))
             page.btnPreview.PerformClick()
             Assert.Equal({"Word|2-词条", "Phonetic|1-Default", "Meaning|1-Default"},
                          page.lvField.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text))
-            Assert.Equal("<font face=微软雅黑 size=5 color=#FF0000>apple</font><br/><font face=Tahoma size=3 color=#000000>ˈæpl</font><br/>" &
-                         "<font face=Tahoma size=3 color=#000000>a&nbsp;red&nbsp;fruit</font><br/>", page.wbPreview.Document.Body.InnerHtml)
+            Assert.Equal("<font face=""微软雅黑"" size=5 color=#FF0000>apple</font><br/><font face=""Tahoma"" size=3 color=#000000>ˈæpl</font><br/>" &
+                         "<font face=""Tahoma"" size=3 color=#000000>a&nbsp;red&nbsp;fruit</font><br/>", page.wbPreview.Document.Body.InnerHtml)
             page.cmbSheet.SelectedIndex = 1
             page.btnPreview.PerformClick()
             Assert.Contains("Empty Sheet!", page.wbPreview.Document.Body.InnerHtml)
+            ' A sheet named with a space, whose first row has an empty cell and an apostrophe.
+            page.cmbSheet.SelectedIndex = 2
+            page.btnPreview.PerformClick()
+            Assert.Equal("<font face=""微软雅黑"" size=5 color=#FF0000>fig</font><br/><font face=""Tahoma"" size=3 color=#000000>&nbsp;</font><br/>" &
+                         "<font face=""Tahoma"" size=3 color=#000000>it&#39;s&nbsp;sweet</font><br/>", page.wbPreview.Document.Body.InnerHtml)
+            Assert.Empty(Messages)
         End Using
     End Sub
 
@@ -38,12 +44,12 @@ Public Class ImportTests
             Assert.Equal(page.lvField.Top + page.lvField.Items(1).Position.Y, styles.Top)
             styles.SelectedIndex = 1
             Assert.Equal("2-词条", page.lvField.Items(1).SubItems(1).Text)
-            Assert.Contains("<font face=微软雅黑 size=5 color=#FF0000>ˈæpl</font>", page.wbPreview.Document.Body.InnerHtml)
+            Assert.Contains("<font face=""微软雅黑"" size=5 color=#FF0000>ˈæpl</font>", page.wbPreview.Document.Body.InnerHtml)
             page.btnStart.PerformClick()
             Assert.Equal({"Import completed!"}, Messages)
             Assert.Equal("apple,pear,plum", Scalar("select group_concat(entry) from (select entry from entry where dictid = 1 order by id)"))
-            Assert.Equal("<font face=微软雅黑 size=5 color=#FF0000>pear</font><br/><font face=微软雅黑 size=5 color=#FF0000>&nbsp;</font><br/>" &
-                         "<font face=Tahoma size=3 color=#000000>a&nbsp;green&nbsp;fruit</font><br/>", Blob2String(Scalar("select html from entry where entry = 'pear'")))
+            Assert.Equal("<font face=""微软雅黑"" size=5 color=#FF0000>pear</font><br/><font face=""微软雅黑"" size=5 color=#FF0000>&nbsp;</font><br/>" &
+                         "<font face=""Tahoma"" size=3 color=#000000>a&nbsp;green&nbsp;fruit</font><br/>", Blob2String(Scalar("select html from entry where entry = 'pear'")))
         End Using
     End Sub
 End Class
