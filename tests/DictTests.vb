@@ -48,11 +48,12 @@ Public Class DictTests
 
     <Fact>
     Public Sub FilterKeepsLikeAndEqualMatchesAndEmptyShowsAll()
-        FreshData("INSERT INTO dict (title) VALUES ('abc one'); INSERT INTO dict (title) VALUES ('xyz'); INSERT INTO dict (title) VALUES ('zabc');")
+        FreshData("INSERT INTO dict (title, description) VALUES ('abc one', 'the first'); INSERT INTO dict (title) VALUES ('xyz'); INSERT INTO dict (title) VALUES ('zabc');")
         Using main As New frmMain
             Dim list As BaseList = OpenPage(main, 0, 1)
             Dim titles = Function() list.grdList.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray
             Assert.Equal({"zabc", "xyz", "abc one"}, titles())
+            Assert.Equal("the first", list.grdList.Rows(2).Cells(2).Value)
             list.cmbField.Text = "TITLE" : list.cmbSign.Text = "like" : list.txtFilter.Text = "abc"
             list.btnFilter.PerformClick()
             Assert.Equal({"zabc", "abc one"}, titles())

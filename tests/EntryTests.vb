@@ -5,12 +5,15 @@ Public Class EntryTests
         "INSERT INTO entry (dictid, entry, detail, html, createdate) VALUES (1, 'apple', '2.0uncompress', '<p>apple</p>', '20260101');"
 
     <Fact>
-    Public Sub NewEntryWithoutDictionaryShowsTheDictionaryBand()
+    Public Sub WithoutDictionaryNewEntryShowsTheDictionaryBandAndEditEntryFiltersNothing()
         FreshData()
         Using main As New frmMain
             Assert.Null(OpenPage(main, 1, 0))
             Assert.Equal({"You should create dictionary firstly!"}, Messages)
             Assert.Equal(0, main.curoutlookBar.SelectedBand)
+            Dim list As EntryList = OpenPage(main, 1, 1)
+            list.btnFilter.PerformClick()
+            Assert.Equal(0, list.lstEntry.Items.Count)
         End Using
     End Sub
 
@@ -83,6 +86,30 @@ Public Class EntryTests
                 Assert.Equal(New Size(220, 165), thumb.Size)
             End Using
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditEntryOpensTheEntryOfTheListsOwnDatabase()
+        FreshData(FRUIT)
+        Dim other As String = IO.Path.Combine(IO.Path.GetTempPath, "mdxmaker-other.db3")
+        Dim edited As String = ""
+        OnDialog = Sub(f)
+                       OnDialog = Nothing
+                       f.BeginInvoke(Sub()
+                                         edited = Find(Of Entry2)(f).Editor.textbox.Text
+                                         f.Close()
+                                     End Sub)
+                   End Sub
+        Using main As New frmMain
+            main.Show()
+            ' A copy of the started database, then the program's own file changes.
+            IO.File.Copy(DbFile, other, True)
+            Scalar("update entry set entry = 'kiwi' where id = 2")
+            Dim list As New EntryList(main, other) With {.Parent = main.pnlRight}
+            list.lstEntry.SelectedIndex = 1
+            DoubleClick(list.lstEntry)
+        End Using
+        Assert.Equal("banana", edited)
     End Sub
 
     <Fact>

@@ -25,6 +25,34 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
+    Public Sub UpdateThatFailsSaysSoAndKeepsEveryOldEntry()
+        ' The second entry's html is shorter than its headword.
+        FreshData("DELETE FROM system WHERE id = 2; INSERT INTO dict (title) VALUES ('Fruit');" &
+                  "INSERT INTO entry (dictid, entry, html) VALUES (1, 'cat', 'cat<p>a pet</p></>');" &
+                  "INSERT INTO entry (dictid, entry, html) VALUES (1, 'banana', 'ba');")
+        Dim failure As Exception = Nothing
+        OnDialog = Sub(f)
+                       OnDialog = Nothing
+                       f.BeginInvoke(Sub()
+                                         Try
+                                             Find(Of Update)(f).btnOk.PerformClick()
+                                         Catch ex As Exception
+                                             failure = ex
+                                         End Try
+                                         f.Close()
+                                     End Sub)
+                   End Sub
+        Using main As New frmMain
+            main.Show()
+            Application.DoEvents()
+        End Using
+        Assert.Null(failure)
+        Assert.Single(Messages)
+        Assert.Null(Scalar("select data from system where name = 'version'"))
+        Assert.Equal("cat<p>a pet</p></>", Blob2String(Scalar("select html from entry where entry = 'cat'")))
+    End Sub
+
+    <Fact>
     Public Sub StartMakesTheStyleTableOnlyWhereThereIsNone()
         FreshData()
         Using main As New frmMain
