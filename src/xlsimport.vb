@@ -460,6 +460,11 @@ Public Class xlsimport
 
         ' Stored as eight digits: year, then month, then day.
         sDate = Format(Date.Today, "yyyyMMdd")
+        ' With no dictionary there is nowhere to import to.
+        If cmbDictList.Items.Count = 0 Then
+            MsgBox("You should create dictionary firstly!")
+            Exit Sub
+        End If
         iCurDictId = cmbDictList.Text.Substring(0, cmbDictList.Text.IndexOf("-"))
         SQLcommand = SQLConnect.CreateCommand
         ' All inserts share one transaction that is committed only after the last row. An

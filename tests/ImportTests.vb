@@ -30,6 +30,18 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub StartImportWithoutDictionarySaysSoAndInsertsNothing()
+        FreshData()
+        Using main As New frmMain
+            Dim page As xlsimport = OpenWorkbook(main)
+            page.btnPreview.PerformClick()
+            page.btnStart.PerformClick()
+            Assert.Equal({"You should create dictionary firstly!"}, Messages)
+            Assert.Equal(0L, Scalar("select count(*) from entry"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartImportInsertsOneEntryARow()
         FreshData("INSERT INTO dict (title) VALUES ('Fruit');")
         Using main As New frmMain
