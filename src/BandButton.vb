@@ -33,8 +33,8 @@ Friend Class BandButton : Inherits System.Windows.Forms.Button
 
         AddHandler Me.Click, AddressOf SelectBand
 
-        AddHandler Me.MouseLeave, AddressOf Me.OnMouseLeave2
-        AddHandler Me.MouseMove, AddressOf Me.OnMouseMove2
+        AddHandler Me.MouseLeave, AddressOf Me.BandButton_MouseLeave
+        AddHandler Me.MouseMove, AddressOf Me.BandButton_MouseMove
 
         ismouseEnter = False
 
@@ -59,8 +59,8 @@ Friend Class BandButton : Inherits System.Windows.Forms.Button
 
         AddHandler Me.Click, AddressOf SelectBand
 
-        AddHandler Me.MouseLeave, AddressOf Me.OnMouseLeave2
-        AddHandler Me.MouseMove, AddressOf Me.OnMouseMove2
+        AddHandler Me.MouseLeave, AddressOf Me.BandButton_MouseLeave
+        AddHandler Me.MouseMove, AddressOf Me.BandButton_MouseMove
 
         ismouseEnter = False
     End Sub
@@ -71,7 +71,7 @@ Friend Class BandButton : Inherits System.Windows.Forms.Button
 
     End Sub
 
-    Private Sub OnMouseLeave2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BandButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
         If ismouseEnter Then
             Me.BackColor = System.Drawing.Color.Moccasin
             ismouseEnter = False
@@ -79,7 +79,7 @@ Friend Class BandButton : Inherits System.Windows.Forms.Button
 
     End Sub
 
-    Private Sub OnMouseMove2(ByVal sender As Object, ByVal args As System.Windows.Forms.MouseEventArgs)
+    Private Sub BandButton_MouseMove(ByVal sender As Object, ByVal args As System.Windows.Forms.MouseEventArgs)
         ' The highlight is set only while the pointer is more than 2 pixels inside the right and
         ' bottom edges.
         If args.X < Me.Size.Width - 2 Then

@@ -142,10 +142,10 @@ Public Class BaseList
                     cmbField.Items.Add(SQLreader.GetName(i).ToUpper)
                 Next
 
-                Dim iRead As Object() = New Object(SQLreader.FieldCount - 1) {}
+                Dim rowValues As Object() = New Object(SQLreader.FieldCount - 1) {}
                 While SQLreader.Read
-                    SQLreader.GetValues(iRead)
-                    grdList.Rows.Add(iRead)
+                    SQLreader.GetValues(rowValues)
+                    grdList.Rows.Add(rowValues)
                 End While
 
             End If
@@ -251,7 +251,7 @@ Public Class BaseList
         End If
     End Sub
 
-    Private Sub btnFliter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFilter.Click
+    Private Sub btnFilter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim fltr As String = Trim(txtFilter.Text)
         If cmbField.Text = "ID" Then
             ' Only the typed text goes through the @filter parameter. The column name and operator

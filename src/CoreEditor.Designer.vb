@@ -34,7 +34,7 @@ Partial Class CoreEditor
         Me.tbbtnUnder = New System.Windows.Forms.ToolStripButton()
         Me.tbbtnItalic = New System.Windows.Forms.ToolStripButton()
         Me.tbbtnLink = New System.Windows.Forms.ToolStripButton()
-        Me.tbtbnImage = New System.Windows.Forms.ToolStripButton()
+        Me.tbbtnImage = New System.Windows.Forms.ToolStripButton()
         Me.tbbtnCopy = New System.Windows.Forms.ToolStripButton()
         Me.tbbtnPaste = New System.Windows.Forms.ToolStripButton()
         Me.tbbtnUndo = New System.Windows.Forms.ToolStripButton()
@@ -53,7 +53,7 @@ Partial Class CoreEditor
         'tsMain
         '
         Me.tsMain.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbcmbStyle, Me.tbcmbFontName, Me.tbbtnSize, Me.tbbtnColor, Me.tbbtnBackcolor, Me.tbbtnBold, Me.tbbtnUnder, Me.tbbtnItalic, Me.tbbtnLink, Me.tbtbnImage, Me.tbbtnCopy, Me.tbbtnPaste, Me.tbbtnUndo, Me.tbbtnRedo})
+        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbcmbStyle, Me.tbcmbFontName, Me.tbbtnSize, Me.tbbtnColor, Me.tbbtnBackcolor, Me.tbbtnBold, Me.tbbtnUnder, Me.tbbtnItalic, Me.tbbtnLink, Me.tbbtnImage, Me.tbbtnCopy, Me.tbbtnPaste, Me.tbbtnUndo, Me.tbbtnRedo})
         Me.tsMain.Location = New System.Drawing.Point(0, 0)
         Me.tsMain.Name = "tsMain"
         Me.tsMain.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
@@ -168,15 +168,15 @@ Partial Class CoreEditor
         Me.tbbtnLink.Text = "ToolStripButton5"
         Me.tbbtnLink.ToolTipText = "Link"
         '
-        'tbtbnImage
+        'tbbtnImage
         '
-        Me.tbtbnImage.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.tbtbnImage.Image = CType(resources.GetObject("tbtbnImage.Image"), System.Drawing.Image)
-        Me.tbtbnImage.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.tbtbnImage.Name = "tbtbnImage"
-        Me.tbtbnImage.Size = New System.Drawing.Size(23, 22)
-        Me.tbtbnImage.Text = "ToolStripButton6"
-        Me.tbtbnImage.ToolTipText = "Insert image"
+        Me.tbbtnImage.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbbtnImage.Image = CType(resources.GetObject("tbbtnImage.Image"), System.Drawing.Image)
+        Me.tbbtnImage.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbbtnImage.Name = "tbbtnImage"
+        Me.tbbtnImage.Size = New System.Drawing.Size(23, 22)
+        Me.tbbtnImage.Text = "ToolStripButton6"
+        Me.tbbtnImage.ToolTipText = "Insert image"
         '
         'tbbtnCopy
         '
@@ -298,7 +298,7 @@ Partial Class CoreEditor
     Friend WithEvents tbbtnUnder As System.Windows.Forms.ToolStripButton
     Friend WithEvents tbbtnItalic As System.Windows.Forms.ToolStripButton
     Friend WithEvents tbbtnLink As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tbtbnImage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbbtnImage As System.Windows.Forms.ToolStripButton
     Friend WithEvents tbbtnPaste As System.Windows.Forms.ToolStripButton
     Friend WithEvents crDlg As System.Windows.Forms.ColorDialog
     Friend WithEvents tbbtnUndo As System.Windows.Forms.ToolStripButton

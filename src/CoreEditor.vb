@@ -170,7 +170,7 @@ Public Class CoreEditor
         End If
     End Sub
 
-    Private Sub tbtbnImage_Click(sender As Object, e As EventArgs) Handles tbtbnImage.Click
+    Private Sub tbbtnImage_Click(sender As Object, e As EventArgs) Handles tbbtnImage.Click
         Dim imagepath As String = ""
         Dim savename As String = ""
         Dim fileDlg As New OpenFileDialog

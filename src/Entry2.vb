@@ -101,9 +101,9 @@ Public Class Entry2
                     SQLreader.Close()
                     SQLcommand.Dispose()
                     'serch dict-name in list-box 
-                    For ierm As Integer = 0 To cmbDictList.Items.Count - 1
-                        If CDbl(cmbDictList.Items(ierm).ToString().Substring(0, cmbDictList.Items(ierm).ToString().IndexOf("-"))) = iCurDictId Then
-                            cmbDictList.SelectedIndex = ierm
+                    For i As Integer = 0 To cmbDictList.Items.Count - 1
+                        If CDbl(cmbDictList.Items(i).ToString().Substring(0, cmbDictList.Items(i).ToString().IndexOf("-"))) = iCurDictId Then
+                            cmbDictList.SelectedIndex = i
                             Exit For
                         End If
                     Next
@@ -177,7 +177,7 @@ Public Class Entry2
             e.DrawFocusRectangle()
         End If
 
-        Dim bush As Brush = Nothing
+        Dim myBrush As Brush = Nothing
         Try
             SQLcommand = SQLConnect.CreateCommand
             SQLcommand.CommandText = String.Format("select fontname,fontsize,color from style where id = {0}", id)
@@ -210,17 +210,17 @@ Public Class Entry2
             R = Short.Parse(fontColor.Substring(1, 2), System.Globalization.NumberStyles.AllowHexSpecifier)
             G = Short.Parse(fontColor.Substring(3, 2), System.Globalization.NumberStyles.AllowHexSpecifier)
             B = Short.Parse(fontColor.Substring(5, 2), System.Globalization.NumberStyles.AllowHexSpecifier)
-            bush = New SolidBrush(Color.FromArgb(CInt(R), CInt(G), CInt(B)))
-            bush.Dispose()
-            bush = New SolidBrush(ConvertToColor(fontColor))
+            myBrush = New SolidBrush(Color.FromArgb(CInt(R), CInt(G), CInt(B)))
+            myBrush.Dispose()
+            myBrush = New SolidBrush(ConvertToColor(fontColor))
             Using font As New System.Drawing.Font(fontname, CSng(fontSize))
-                e.Graphics.DrawString(cmb.Items(e.Index).ToString, font, bush, e.Bounds)
+                e.Graphics.DrawString(cmb.Items(e.Index).ToString, font, myBrush, e.Bounds)
             End Using
         Finally
-            If bush IsNot Nothing Then
-                bush.Dispose()
+            If myBrush IsNot Nothing Then
+                myBrush.Dispose()
             End If
-            bush = Nothing
+            myBrush = Nothing
         End Try
     End Sub
 
@@ -264,15 +264,15 @@ Public Class Entry2
     Private Sub StyleSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
 
         Dim selobj As Object = Editor.wbMain.Document.DomDocument.selection
-        Dim selecedStyleID As Integer
+        Dim selectedStyleID As Integer
         Dim fontSize As Integer
         Dim fontname As String = ""
         Dim fontColor As String = ""
         ' Style items are "id-name" strings, so the id is the text before the first "-". A name
         ' may contain "-" too, but an item with no "-" makes Substring throw.
-        selecedStyleID = CInt(Editor.tbcmbStyle.Text.Substring(0, Editor.tbcmbStyle.Text.IndexOf("-")))
+        selectedStyleID = CInt(Editor.tbcmbStyle.Text.Substring(0, Editor.tbcmbStyle.Text.IndexOf("-")))
         SQLcommand = SQLConnect.CreateCommand
-        SQLcommand.CommandText = String.Format("select fontname,fontsize,color from style where id = {0}", selecedStyleID)
+        SQLcommand.CommandText = String.Format("select fontname,fontsize,color from style where id = {0}", selectedStyleID)
         SQLreader = SQLcommand.ExecuteReader()
         If SQLreader.HasRows Then
             While SQLreader.Read()

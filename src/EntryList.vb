@@ -141,7 +141,7 @@ Public Class EntryList
 
     Private Sub EditCurEntry()
         Dim myform As New Form
-        Dim create As Entry2
+        Dim myDlg As Entry2
         With myform
             .StartPosition = FormStartPosition.CenterParent
             .BackColor = Color.LightGray
@@ -153,12 +153,12 @@ Public Class EntryList
         End With
 
         ' The editor opens the same database as this list.
-        create = New Entry2(myform, sdbfile, Entry2.OperateMode.Edit, iCurDictId, iCurEntryId)
-        create.Parent = myform
-        myform.Width = create.Editor.Width + 5
-        myform.Height = create.Height + 30
+        myDlg = New Entry2(myform, sdbfile, Entry2.OperateMode.Edit, iCurDictId, iCurEntryId)
+        myDlg.Parent = myform
+        myform.Width = myDlg.Editor.Width + 5
+        myform.Height = myDlg.Height + 30
 
-        create.Dock = DockStyle.Fill
+        myDlg.Dock = DockStyle.Fill
 
         ' This blocks until the dialog closes; the entry list is not reloaded afterwards.
         myform.ShowDialog()

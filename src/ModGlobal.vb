@@ -366,28 +366,27 @@ Module ModGlobal
         Dim ow, oh As Integer
         '缩略图的宽、高
         Dim tocw, toch As Integer
-        ow = 0
+        tocw = 0
         toch = 0
-        tocw = sourceImage.Width
+        ow = sourceImage.Width
         oh = sourceImage.Height
 
         ' Shrinks to fit inside destWidth by destHeight while keeping the aspect ratio. For
-        ' example, 800x600 into 200x200 gives 200x150. Smaller images keep their size. toch is
-        ' used as the width and ow as the height.
-        If (oh > destHeight) OrElse (tocw > destWidth) Then
-            If tocw * destHeight > oh * destWidth Then
-                toch = destWidth
-                ow = (destWidth * oh) / tocw
+        ' example, 800x600 into 200x200 gives 200x150. Smaller images keep their size.
+        If (oh > destHeight) OrElse (ow > destWidth) Then
+            If ow * destHeight > oh * destWidth Then
+                tocw = destWidth
+                toch = (destWidth * oh) / ow
             Else
-                ow = destHeight
-                toch = (tocw * destHeight) / oh
+                toch = destHeight
+                tocw = (ow * destHeight) / oh
             End If
         Else
-            toch = tocw
-            ow = oh
+            tocw = ow
+            toch = oh
         End If
         '新建一个bmp图片
-        Dim destImage As New System.Drawing.Bitmap(toch, ow)
+        Dim destImage As New System.Drawing.Bitmap(tocw, toch)
         '新建一个画板
         Dim g As Graphics = Graphics.FromImage(destImage)
         '清白画布
@@ -397,7 +396,7 @@ Module ModGlobal
         g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         '在新画面中重画正在缩小的底片内容以实行缩小
-        g.DrawImage(sourceImage, New Rectangle(0, 0, toch, ow), 0, 0, sourceImage.Width, sourceImage.Height, GraphicsUnit.Pixel)
+        g.DrawImage(sourceImage, New Rectangle(0, 0, tocw, toch), 0, 0, sourceImage.Width, sourceImage.Height, GraphicsUnit.Pixel)
         '销毁画板
         g.Dispose()
 

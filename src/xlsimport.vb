@@ -393,7 +393,7 @@ Public Class xlsimport
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         Dim strSQL As String = ""
-        Dim iSheetData As New DataTable
+        Dim dtSheetData As New DataTable
         Dim i As Integer
         Dim lvi As ListViewItem
 
@@ -405,14 +405,14 @@ Public Class xlsimport
             strSQL = String.Format("SELECT * FROM [{0}$]", cmbSheet.Text.Trim())
             oleda.SelectCommand = New OleDbCommand(strSQL, _oleConn)
 
-            oleda.Fill(iSheetData)
-            DataGridView1.DataSource = iSheetData
+            oleda.Fill(dtSheetData)
+            DataGridView1.DataSource = dtSheetData
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            If iSheetData IsNot Nothing Then
-                iSheetData.Dispose()
-                iSheetData = Nothing
+            If dtSheetData IsNot Nothing Then
+                dtSheetData.Dispose()
+                dtSheetData = Nothing
             End If
         End Try
 

@@ -78,7 +78,7 @@ Public Class EntryTests
             Dim editor As CoreEditor = page.Editor
             editor.wbMain.Select(editor.wbMain.TextLength, 0)
             AnswerFileDialog(source)
-            editor.tbtbnImage.PerformClick()
+            editor.tbbtnImage.PerformClick()
             Dim html As String = editor.wbMain.Document.Body.InnerHtml
             Dim saved As String = html.Substring(html.LastIndexOf("<img src=""") + 10).TrimEnd(""""c, ">"c)
             Assert.StartsWith(gDataPath & "\", saved)
