@@ -150,7 +150,7 @@ Public Class BaseList
 
             End If
         Catch ex As Exception
-            MsgBox("Filter string is error!", MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+            MsgBox("Filter string is error!", MsgBoxStyle.Exclamation, APP_NAME)
         Finally
             ' A first query that fails leaves no reader to close.
             If SQLreader IsNot Nothing Then SQLreader.Close()
@@ -217,7 +217,7 @@ Public Class BaseList
     Private Sub FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
         If Not pnlExport.ExportThread Is Nothing Then
             If pnlExport.ExportThread.ThreadState <> System.Threading.ThreadState.Stopped Then
-                If MessageBox.Show("Mdx source file exporting is in process, Stop export ？", "Mdx Source File Maker", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                If MessageBox.Show("Mdx source file exporting is in process, Stop export ？", APP_NAME, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     e.Cancel = True
                 End If
             End If

@@ -37,7 +37,7 @@ Public Class CoreEditor
         Doc = wbMain.Document
         ' The style block must be written before editing starts so every paragraph gets a 3pt top
         ' margin and 120% line height instead of the browser's default paragraph spacing.
-        wbMain.Document.Write("<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style>")
+        wbMain.Document.Write(P_STYLE)
         wbMain.Document.ExecCommand("EditMode", False, wbMain)
         ' Index 2 is "宋体", which matches the FontName command below. bStartFont is still False
         ' here, so the SelectedIndexChanged handler skips its own command.
@@ -189,7 +189,7 @@ Public Class CoreEditor
             If FileIO.FileSystem.FileExists(savename) Then
                 Me.wbMain.Document.ExecCommand("InsertImage", False, savename)
             Else
-                MsgBox("Insert Image error!", , "Mdx Source File Maker")
+                MsgBox("Insert Image error!", , APP_NAME)
             End If
         End If
     End Sub

@@ -109,9 +109,9 @@ Public Class Dict
                 iret = SQLcommand.ExecuteNonQuery()
                 SQLcommand.Dispose()
                 If iret > 0 Then
-                    MsgBox("Dictionary infomation saved!", MsgBoxStyle.OkOnly, "Mdx Source File Maker")
+                    MsgBox("Dictionary infomation saved!", MsgBoxStyle.OkOnly, APP_NAME)
                 Else
-                    MsgBox("Error to save dictionary infomation!", MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+                    MsgBox("Error to save dictionary infomation!", MsgBoxStyle.Exclamation, APP_NAME)
                 End If
             Case OperateMode.Edit
                 ' -1 means no dictionary id was given, and then nothing is saved.
@@ -124,9 +124,9 @@ Public Class Dict
                     iret = SQLcommand.ExecuteNonQuery()
                     SQLcommand.Dispose()
                     If iret > 0 Then
-                        MsgBox("Dictionary infomation Updated!", MsgBoxStyle.OkOnly, "Mdx Source File Maker")
+                        MsgBox("Dictionary infomation Updated!", MsgBoxStyle.OkOnly, APP_NAME)
                     Else
-                        MsgBox("Error to update dictionary infomation!", MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+                        MsgBox("Error to update dictionary infomation!", MsgBoxStyle.Exclamation, APP_NAME)
                     End If
                 End If
             Case OperateMode.Delete
@@ -179,7 +179,7 @@ Public Class Dict
         ' Ctrl+V inserts only the plain clipboard text. Handled stops the box's own paste, so
         ' formatting is never pasted.
         If e.Control And e.KeyCode = Keys.V Then
-            rtfInfo.SelectedText = Clipboard.GetText().ToString()
+            rtfInfo.SelectedText = Clipboard.GetText()
             e.Handled = True
         End If
     End Sub

@@ -167,7 +167,7 @@ Public Class DictExport
                             Invoke(Sub() pbExportDict.Value += 1)
                             ' Each record is the headword on one line, a shared style line, the
                             ' HTML body, then a "</>" line that closes the entry.
-                            MafSW.Write(SQLreader.GetString(0) & vbCrLf & "<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style>" & vbCrLf)
+                            MafSW.Write(SQLreader.GetString(0) & vbCrLf & P_STYLE & vbCrLf)
                             MafSW.Write(Replace(Blob2String(SQLreader("html")), oldSource, newSource) & vbCrLf & "</>")
                             MafSW.Write(vbCrLf)
                         End While
@@ -183,7 +183,7 @@ Public Class DictExport
             End With
 
         Else
-            MessageBox.Show("No entries of current dictionary !", "Mdx Source File Maker", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("No entries of current dictionary !", APP_NAME, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
     End Sub
     '*****************************************************************************************************
@@ -199,7 +199,7 @@ Public Class DictExport
 
         tExportDict = New Thread(AddressOf Me.ExportDict)
 
-        tExportDict.Name = CStr("ExportDict")
+        tExportDict.Name = "ExportDict"
         ' As a background thread, an unfinished export does not keep the process alive once the
         ' foreground threads end.
         tExportDict.IsBackground = True

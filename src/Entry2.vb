@@ -68,24 +68,19 @@ Public Class Entry2
 
         ' The handler is attached only after LoadStyle has selected index 0, so loading the style
         ' list does not apply a style to the document.
-        AddHandler CType(Editor.tbcmbStyle, ToolStripComboBox).SelectedIndexChanged, _
+        AddHandler Editor.tbcmbStyle.SelectedIndexChanged, _
             AddressOf StyleSelectedIndexChanged
-        cmb = CType(Editor.tbcmbStyle, ToolStripComboBox).ComboBox
+        cmb = Editor.tbcmbStyle.ComboBox
         ' Variable owner-draw lets StyleMeasureItem give each style row a height that fits its own
         ' font.
         cmb.DrawMode = DrawMode.OwnerDrawVariable
         AddHandler cmb.MeasureItem, AddressOf StyleMeasureItem
         AddHandler cmb.DrawItem, AddressOf StyleItemDraw
-        AddHandler CType(Editor.tbbtnLink, ToolStripButton).Click, AddressOf AddLink
+        AddHandler Editor.tbbtnLink.Click, AddressOf AddLink
         SQLcommand = SQLConnect.CreateCommand
         Select Case Me.oMode
             Case OperateMode.Create
-                Editor.wbMain.Document.Write("<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style>" & vbCrLf & _
-                                                "<p><font color=red size=5>Entry</font></p>" + _
-                                                "<p><font color=blue size=3>[]</font></p>" + _
-                                                "<p><font color=black size=3>Explanation</font></p>" + _
-                                                "<p><font color=#804040 size=3>Usage</font></p>" + _
-                                                "<p><font color=green size=3>Usage Example</font></p>")
+                Editor.wbMain.Document.Write(P_STYLE & vbCrLf & T_DEFAULT)
                 Editor.textbox.Text = "Entry"
                 cmbDictList.Focus()
                 
@@ -94,8 +89,8 @@ Public Class Entry2
                     SQLcommand.CommandText = String.Format("select id,entry,html from entry where id = {0} ", iCurId)
                     SQLreader = SQLcommand.ExecuteReader()
                     While SQLreader.Read
-                        Editor.wbMain.Document.Write("<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style>" + _
-                                                     Blob2String(CType(SQLreader("html"), Byte())))
+                        Editor.wbMain.Document.Write(P_STYLE + _
+                                                     Blob2String(SQLreader("html")))
                         Editor.textbox.Text = SQLreader.GetString(1)
                     End While
                     SQLreader.Close()
@@ -298,11 +293,9 @@ Public Class Entry2
 
     Private Sub AddLink(ByVal sender As Object, ByVal e As EventArgs)
         SelectEntry()
-        Dim EntryID As String = ""
-        EntryID = CurEntry
         ' An empty CurEntry means the user refused the link in the closing prompt.
-        If EntryID.Length > 0 Then
-            Editor.AddLink(EntryID, "entry://" & EntryID)
+        If CurEntry.Length > 0 Then
+            Editor.AddLink(CurEntry, "entry://" & CurEntry)
         End If
 
     End Sub
@@ -339,7 +332,7 @@ Public Class Entry2
 
     Private Sub frmEdit_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
         Dim dlgrst As DialogResult = MessageBox.Show(String.Format("Add [{0}] as link ？", CurEntry), _
-                                                     "Mdx Source File Maker", _
+                                                     APP_NAME, _
                                                      MessageBoxButtons.YesNo, _
                                                      MessageBoxIcon.Question)
         If dlgrst = Windows.Forms.DialogResult.No Then
@@ -373,23 +366,19 @@ Public Class Entry2
                 ' insert and a "Yes". In every other case the button stays disabled.
                 If res > 0 Then
                     Dim dloutput As DialogResult = MessageBox.Show("Entry infomation saved, Create next entry ？", _
-                                                                   "Mdx Source File Maker", _
+                                                                   APP_NAME, _
                                                                    MessageBoxButtons.YesNo, _
                                                                    MessageBoxIcon.Question)
                     If dloutput = Windows.Forms.DialogResult.Yes Then
                         Editor.clearwb()
-                        Editor.wbMain.Document.Body.InnerHtml = "<p><font color=red size=5>Entry</font></p>" + _
-                                                "<p><font color=blue size=3>[]</font></p>" + _
-                                                "<p><font color=black size=3>Explanation</font></p>" + _
-                                                "<p><font color=#804040 size=3>Usage</font></p>" + _
-                                                "<p><font color=green size=3>Usage Example</font></p>"
+                        Editor.wbMain.Document.Body.InnerHtml = T_DEFAULT
                         Editor.textbox.Text = "Entry"
                         cmbDictList.Focus()
                         bSaved = False
                         tbbtnSave.Enabled = True
                     End If
                 Else
-                    MsgBox("Error to save entry infomation!", MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+                    MsgBox("Error to save entry infomation!", MsgBoxStyle.Exclamation, APP_NAME)
                 End If
 
             Case OperateMode.Edit
@@ -407,7 +396,7 @@ Public Class Entry2
                     SQLcommand.Dispose()
 
                     If res > 0 Then
-                        MsgBox("Entry infomation Updated!", MsgBoxStyle.OkOnly, "Mdx Source File Maker")
+                        MsgBox("Entry infomation Updated!", MsgBoxStyle.OkOnly, APP_NAME)
                     End If
                 End If
                 'update current entry
@@ -429,7 +418,6 @@ Public Class Entry2
     End Sub
 
     Private Sub Entry2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtEntry = New TextBox
         ' txtEntry becomes the editor's own textbox, moved into the header panel beside the
         ' dictionary combo. save reads it, so the headword set through Editor.textbox in the
         ' constructor is what gets stored. Load runs after the constructor, so txtEntry is Nothing

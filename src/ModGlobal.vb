@@ -34,14 +34,13 @@ Module ModGlobal
     End Sub
 
     Friend Function GetAppPath() As String
-        Dim curpath As Object = ""
-        curpath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase.ToString)
+        Dim curpath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
 
         If Not Environment.OSVersion.Platform.ToString = "WinCE" Then
             ' "file:\C:\x" on Windows, "file:/tmp/x" under Mono.
             curpath = curpath.Substring(If(Path.DirectorySeparatorChar = "/"c, 5, 6))
         End If
-        Return CStr(curpath)
+        Return curpath
     End Function
 
     Friend Sub InitTemplate(ByVal template As ArrayList)
@@ -272,11 +271,11 @@ Module ModGlobal
                         ' Size comes from the caret at the start of each line, so the paragraph's
                         ' last line decides it. Mixed fonts give no size attribute.
                         Select Case rtf.SelectionFont.Size
-                            Case 18
+                            Case FontSize.large
                                 classstr = " size=5 "
-                            Case 12
+                            Case FontSize.medium
                                 classstr = " size=3 "
-                            Case 9
+                            Case FontSize.small
                                 classstr = " size=2 "
                         End Select
                     Else
@@ -322,7 +321,6 @@ Module ModGlobal
 
     Friend Function ConvertToColor(ByVal clrs As String) As Color
         Dim r, g, b As Integer
-        Dim tmpcolor As Color
         Dim cval As Integer
         If clrs.StartsWith("#") Then
             r = Short.Parse(clrs.Substring(1, 2), Globalization.NumberStyles.AllowHexSpecifier)
@@ -336,8 +334,7 @@ Module ModGlobal
             g = (cval >> 8) And &HFF
             b = (cval >> 16) And &HFF
         End If
-        tmpcolor = Color.FromArgb(r, g, b)
-        Return tmpcolor
+        Return Color.FromArgb(r, g, b)
     End Function
 
     Public Declare Function GetClientRect Lib "user32" (ByVal hwnd As IntPtr, ByRef rc As RECT) As Integer

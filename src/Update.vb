@@ -90,7 +90,7 @@ Public Class Update
                 While SQLreader.Read()
                     iCurEntryId = SQLreader.GetInt32(0)
                     sDesc = SQLreader.GetString(1)
-                    sHtml = Blob2String(CType(SQLreader("html"), Byte()))
+                    sHtml = Blob2String(SQLreader("html"))
                 End While
                 SQLreader.Close()
 
@@ -112,7 +112,7 @@ Public Class Update
         Catch ex As Exception
             ' Nothing of this run is kept; the dialog stays open, and Exit ends the program.
             mytran.Rollback()
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, APP_NAME)
             Exit Sub
         Finally
             If SQLreader IsNot Nothing Then SQLreader.Close()

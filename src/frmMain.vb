@@ -23,7 +23,7 @@ Public Class frmMain
         autoupdate2()
         ' 0.4 20080928
         autoupdate3()
-        Me.Text = "Mdx Source File Maker" & Space(2) & "V0.4"
+        Me.Text = APP_NAME & Space(2) & APP_VERSION
         ' init the outlookbar
         With curoutlookBar
             .Location = New Point(ClientRectangle.X, ClientRectangle.Y)

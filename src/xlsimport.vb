@@ -66,7 +66,7 @@ Public Class xlsimport
         Dim sHtml As String = ""
 
         wbPreview.DocumentText = String.Empty
-        sHtml = "<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style><font color=Blue size=3><strong>User Guide</strong><br/>1.Select source excel file<br/>2.Select target dictionary<br/>3.Select sheet and PREVIEW<br/>4.Set style of fields<br/>5.Click START IMPORT </font>"
+        sHtml = P_STYLE & "<font color=Blue size=3><strong>User Guide</strong><br/>1.Select source excel file<br/>2.Select target dictionary<br/>3.Select sheet and PREVIEW<br/>4.Set style of fields<br/>5.Click START IMPORT </font>"
         wbPreview.Document.Write(sHtml)
         wbPreview.Document.ExecCommand("EditMode", False, wbPreview)
         wbPreview.Document.ExecCommand("FontName", False, "宋体")
@@ -262,11 +262,11 @@ Public Class xlsimport
                 content += sContent
             Next
             wbPreview.Document.Body.InnerHtml = String.Empty
-            wbPreview.Document.Write("<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style>" & content)
+            wbPreview.Document.Write(P_STYLE & content)
             SQLcommand.Dispose()
         Else
             wbPreview.Document.Body.InnerHtml = String.Empty
-            wbPreview.Document.Write("<style><!-- p {margin:3pt 0pt 0pt 0pt; line-height:120%} --></style><p><font face=Arial color=red size=5>Empty Sheet!</font></p>")
+            wbPreview.Document.Write(P_STYLE & "<p><font face=Arial color=red size=5>Empty Sheet!</font></p>")
         End If
     End Sub
 
@@ -524,7 +524,7 @@ Public Class xlsimport
         Catch ex As Exception
             ' No row of this run is kept, and the connection is free for the next import.
             trans.Rollback()
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mdx Source File Maker")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, APP_NAME)
             Exit Sub
         Finally
             If SQLreader IsNot Nothing Then SQLreader.Close()
@@ -532,7 +532,7 @@ Public Class xlsimport
             SQLcommand.Dispose()
         End Try
 
-        MsgBox("Import completed!", MsgBoxStyle.Information, "Mdx Source File Maker")
+        MsgBox("Import completed!", MsgBoxStyle.Information, APP_NAME)
 
     End Sub
 End Class
