@@ -141,7 +141,7 @@ Public Class DictExport
                     SQLcommand.CommandText = "select entry,html from entry where dictid = @dictid order by entry"
                     SQLcommand.Parameters.AddWithValue("@dictid", iCurDictId)
                     SQLreader = SQLcommand.ExecuteReader()
-                    Dim MafSW As System.IO.StreamWriter
+                    Dim MdxSW As System.IO.StreamWriter
 
                     If SQLreader.HasRows Then
                         ' The progress bar belongs to the UI thread, like the summary box below.
@@ -159,19 +159,19 @@ Public Class DictExport
                                End Sub)
                         ' False overwrites an existing file; Encoding.Default writes in the system
                         ' ANSI code page.
-                        MafSW = New System.IO.StreamWriter(OutFrm.FileName, False, System.Text.Encoding.Default)
+                        MdxSW = New System.IO.StreamWriter(OutFrm.FileName, False, System.Text.Encoding.Default)
                         ' Each write reaches the file at once, so an interrupted export leaves the
                         ' entries written so far.
-                        MafSW.AutoFlush = True
+                        MdxSW.AutoFlush = True
                         While SQLreader.Read()
                             Invoke(Sub() pbExportDict.Value += 1)
                             ' Each record is the headword on one line, a shared style line, the
                             ' HTML body, then a "</>" line that closes the entry.
-                            MafSW.Write(SQLreader.GetString(0) & vbCrLf & P_STYLE & vbCrLf)
-                            MafSW.Write(Replace(Blob2String(SQLreader("html")), oldSource, newSource) & vbCrLf & "</>")
-                            MafSW.Write(vbCrLf)
+                            MdxSW.Write(SQLreader.GetString(0) & vbCrLf & P_STYLE & vbCrLf)
+                            MdxSW.Write(Replace(Blob2String(SQLreader("html")), oldSource, newSource) & vbCrLf & "</>")
+                            MdxSW.Write(vbCrLf)
                         End While
-                        MafSW.Close()
+                        MdxSW.Close()
 
                     End If
                     SQLreader.Close()

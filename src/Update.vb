@@ -66,7 +66,7 @@ Public Class Update
 
         Dim i, out As Integer
         Dim sHtml As String = ""
-        Dim sDesc As String = ""
+        Dim sWord As String = ""
 
         btnOk.Enabled = False
 
@@ -89,7 +89,7 @@ Public Class Update
                 SQLreader = SQLcommand.ExecuteReader
                 While SQLreader.Read()
                     iCurEntryId = SQLreader.GetInt32(0)
-                    sDesc = SQLreader.GetString(1)
+                    sWord = SQLreader.GetString(1)
                     sHtml = Blob2String(SQLreader("html"))
                 End While
                 SQLreader.Close()
@@ -97,7 +97,7 @@ Public Class Update
                 ' The stored html begins with the headword, which is cut off. For entry "cat",
                 ' "cat<p>pet</p></>" becomes "<p>pet</p>". Html shorter than the headword makes
                 ' Substring throw.
-                sHtml = sHtml.Substring(sDesc.Length)
+                sHtml = sHtml.Substring(sWord.Length)
                 ' Every "</>" is removed, not only one at the end.
                 sHtml = sHtml.Replace("</>", "")
 
